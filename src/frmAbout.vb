@@ -146,7 +146,7 @@ Public Class frmAbout
         ' set up animation properties
         tmrAboutTimer.Enabled = True
 
-        My.Computer.Audio.Play(sndAboutMusic, AudioPlayMode.BackgroundLoop)
+        My.Computer.Audio.Play(New IO.MemoryStream(sndAboutMusic), AudioPlayMode.BackgroundLoop)
     End Sub
 
     Private Sub pbImage_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbImage.DoubleClick

@@ -36,7 +36,7 @@ Partial Class frmBoard
         'frmBoard
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(300, 300)
         Me.Controls.Add(Me.pbBoard)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.SizableToolWindow

@@ -56,7 +56,7 @@ Module modMain
 
     Public Sub playSound(ByRef snd() As Byte)
         ' Background mode returns immediately, and a new sound replaces one still playing.
-        If isSounds Then My.Computer.Audio.Play(snd, AudioPlayMode.Background)
+        If isSounds Then My.Computer.Audio.Play(New IO.MemoryStream(snd), AudioPlayMode.Background)
     End Sub
 
     Public Sub InitBoard()
