@@ -84,6 +84,7 @@ Public Class frmAbout
         Next y
         ' Now going back to bitmap object from bytes object.
         mystream = New IO.MemoryStream(img)
+        aboutBitmap.Dispose()
         aboutBitmap = Drawing.Image.FromStream(mystream)
         ' Putting the stars on.
         For index As Integer = 0 To NOOFPARTICLES - 1
@@ -179,17 +180,20 @@ Public Class frmAbout
         e.Graphics.DrawString("Created By", fnt1, Brushes.Black, 32, 33)
         e.Graphics.DrawString("Created By", fnt1, gradientBrush, 31, 31)
 
+        gradientBrush.Dispose()
         gradientSize = New RectangleF(32 - (32 * (Math.Sin(time / 2) * Math.Sin(time / 2))), 0, 16, 1)
         gradientBrush = New LinearGradientBrush(gradientSize, Color.White, Color.Gray, LinearGradientMode.Horizontal)
 
         e.Graphics.DrawString("ALRILIO DRARIDEX", fnt2, Brushes.Black, 32, 83)
         e.Graphics.DrawString("ALRILIO DRARIDEX", fnt2, gradientBrush, 31, 81)
 
+        gradientBrush.Dispose()
         gradientSize = New RectangleF(0, time * 10, 1, 6)
         gradientBrush = New LinearGradientBrush(gradientSize, Color.Gold, Color.White, LinearGradientMode.Vertical)
 
         e.Graphics.DrawString("bradetra@gmail.com", fnt1, Brushes.Black, 32, Me.Height - 81)
         e.Graphics.DrawString("bradetra@gmail.com", fnt1, gradientBrush, 31, Me.Height - 83)
+        gradientBrush.Dispose()
 
 
     End Sub

@@ -252,10 +252,14 @@ Public Class frmBoard
         Dim w, h As Integer
         w = pbBoard.Width * 80 / 1023
         h = pbBoard.Height * 80 / 1023
-        Dim p As Bitmap = My.Resources.KongMingPiece.Clone
+        Dim piece As Bitmap = My.Resources.KongMingPiece
+        Dim p As Bitmap = piece.Clone
+        piece.Dispose()
         ' White pixels of this copy become transparent, so only the piece shape is drawn.
         p.MakeTransparent(Color.White)
-        g.DrawImage(My.Resources.KongMingBoard, r)
+        Dim boardImage As Bitmap = My.Resources.KongMingBoard
+        g.DrawImage(boardImage, r)
+        boardImage.Dispose()
 
         Dim dX, X0 As Integer
         X0 = pbBoard.Width * 95 / 1023
@@ -273,6 +277,7 @@ Public Class frmBoard
         If isMouseDown = True Then
             g.DrawImage(p, mousePoint.X - w \ 2, mousePoint.Y - h \ 2, w, h)
         End If
+        p.Dispose()
     End Sub
 
 End Class

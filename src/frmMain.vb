@@ -89,14 +89,14 @@ Public Class frmMain
             ' backslash, LastIndexOf gives -1, so the whole name is kept.
             Me.Text = "Kong Ming - " & dlgOpen.FileName.Substring(dlgOpen.FileName.LastIndexOf("\") + 1)
             Call InitBoard()
-            Dim reader As System.IO.TextReader = New System.IO.StreamReader(dlgOpen.FileName)
-            Dim i As Integer, j As Integer
-            For i = 1 To 7
-                For j = 1 To 7
-                    board(i, j) = CInt(reader.ReadLine())
+            Using reader As System.IO.TextReader = New System.IO.StreamReader(dlgOpen.FileName)
+                Dim i As Integer, j As Integer
+                For i = 1 To 7
+                    For j = 1 To 7
+                        board(i, j) = CInt(reader.ReadLine())
+                    Next
                 Next
-            Next
-            reader.Close()
+            End Using
 
             frmBoard.MdiParent = Me
             frmBoard.Show()
@@ -112,14 +112,14 @@ Public Class frmMain
             frmBoard.Close()
             Me.Text = "Kong Ming - " & dlgOpen.FileName.Substring(dlgOpen.FileName.LastIndexOf("\") + 1)
             Call InitBoard()
-            Dim reader As System.IO.TextReader = New System.IO.StreamReader(dlgOpen.FileName)
-            Dim i As Integer, j As Integer
-            For i = 1 To 7
-                For j = 1 To 7
-                    board(i, j) = CInt(reader.ReadLine())
+            Using reader As System.IO.TextReader = New System.IO.StreamReader(dlgOpen.FileName)
+                Dim i As Integer, j As Integer
+                For i = 1 To 7
+                    For j = 1 To 7
+                        board(i, j) = CInt(reader.ReadLine())
+                    Next
                 Next
-            Next
-            reader.Close()
+            End Using
 
             frmBoard.MdiParent = Me
             frmBoard.Show()
