@@ -27,7 +27,7 @@ Public Class frmBoard
         frmMain.mnuUndo.Enabled = False
     End Sub
 
-    Private Sub frmGame_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmBoard_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         frmMain.mnuBoard.Checked = True
         undoList.Clear()
 
@@ -54,7 +54,7 @@ Public Class frmBoard
         If Me.Top + Me.Height + 62 > frmMain.Height Then Me.Top = frmMain.Height - (Me.Height + 62)
     End Sub
 
-    Private Sub frmGame_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub frmBoard_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         Dim bW, bH, bS As Integer
         bW = Me.Width - 8
         bH = Me.Height - 26
