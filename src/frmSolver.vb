@@ -182,7 +182,7 @@ Public Class frmSolver
             Else
 
                 ' A board change during the search is picked up only after the search ends.
-                Dim stat As Date = Date.Now
+                Dim startTime As Date = Date.Now
                 solutionString = "Solving ..." & vbCrLf & vbCrLf & "If solver will take more time then undone recent change and then reopen it."
                 ' Shows the waiting text before the search, which may run for a long time.
                 Me.BeginInvoke(solverD)
@@ -194,21 +194,21 @@ Public Class frmSolver
                     ' y=4 print as "b4->d4", since Chr(96 + 2) is "b".
                     For i As Integer = solution.Count - 1 To 0 Step -1
                         Select Case i Mod 4
-                            Case Is = 0
+                            Case 0
                                 solutionString &= solution(i).ToString
                                 If i <> 0 Then solutionString &= ", "
-                            Case Is = 1
-                                solutionString &= CStr(Chr(CInt(96 + solution(i))))
-                            Case Is = 2
+                            Case 1
+                                solutionString &= Chr(96 + solution(i))
+                            Case 2
                                 solutionString &= solution(i).ToString & "->"
                             Case Else
-                                solutionString &= CStr(Chr(CInt(96 + solution(i))))
+                                solutionString &= Chr(96 + solution(i))
                         End Select
                     Next i
                 Else
                     solutionString = "No solution"
                 End If
-                solutionString &= vbCrLf & "( " & (Date.Now - stat).TotalSeconds.ToString & " seconds )"
+                solutionString &= vbCrLf & "( " & (Date.Now - startTime).TotalSeconds.ToString & " seconds )"
             End If
 
             Me.BeginInvoke(solverD)
