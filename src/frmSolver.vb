@@ -20,7 +20,7 @@ Public Class frmSolver
         SaveSetting("Kong Ming", "Solver", "X", CStr(Me.Left))
         SaveSetting("Kong Ming", "Solver", "Y", CStr(Me.Top))
         ' Stops a search still running when the window closes.
-        If thrdSolver IsNot DBNull.Value Then thrdSolver.Abort()
+        If thrdSolver IsNot Nothing Then thrdSolver.Abort()
         playSound(sndCloseWindow)
     End Sub
 
